@@ -20,8 +20,8 @@ Public Class ClsBiff
         End Sub
     End Class
 
-    ' The drawing data of the last workbook loaded: MSODRAWINGGROUP (EBh) with its CONTINUE
-    ' records, and MSODRAWING (ECh).
+    ' The drawing data of the last workbook loaded: MSODRAWINGGROUP (EBh) and MSODRAWING (ECh),
+    ' each with its CONTINUE records.
     Public Shared BiffDataStrEBH As New System.Text.StringBuilder
     Public Shared BiffDataStrECH As New System.Text.StringBuilder
 
@@ -64,7 +64,7 @@ Public Class ClsBiff
             ' LastType is the record that a CONTINUE continues.
             If b.RecType <> ClsRecTypes.RECTYPE_CONTINUE Then LastType = b.RecType
             If LastType = ClsRecTypes.RECTYPE_MSODRAWINGGROUP Then BiffDataStrEBH.Append(b.Data)
-            If b.RecType = ClsRecTypes.RECTYPE_MSODRAWING Then BiffDataStrECH.Append(b.Data)
+            If LastType = ClsRecTypes.RECTYPE_MSODRAWING Then BiffDataStrECH.Append(b.Data)
             lBiff.Add(b)
         Loop
         UpdateAdr(lBiff)

@@ -267,8 +267,7 @@ namespace WindowsApplication1
 		private object GetBiffName(int Type)
 		{
 			// Reopens biff.txt for every record. Each line must be "hexType,name", and a line
-			// without a comma makes parts[1] throw. The reader is only closed when no match is
-			// found.
+			// without a comma makes parts[1] throw.
 			global::System.IO.StreamReader streamReader = new global::System.IO.StreamReader(global::WindowsApplication1.My.MyProject.Application.Info.DirectoryPath + "\\biff.txt", global::System.Text.Encoding.Default);
 			checked
 			{
@@ -280,6 +279,7 @@ namespace WindowsApplication1
 					// "3C" matches type 60.
 					if (Conversions.ToDouble("&h" + parts[0].Trim()) == (double)Type)
 					{
+						streamReader.Close();
 						return parts[1].Trim();
 					}
 				}
@@ -306,10 +306,9 @@ namespace WindowsApplication1
 
 		private int ChkType(long type)
 		{
-			// The header is divided by 65536 and rounded rather than shifted, so a low half of
-			// 0x8000 or more rounds the result up by one. The record-type half, which is the high
-			// 16 bits, is expected in the range 0xF000 to 0xF004 here.
-			switch (checked((long)global::System.Math.Round(unchecked((double)type / 65536.0))))
+			// The record-type half, which is the high 16 bits, is expected in the range 0xF000 to
+			// 0xF004 here.
+			switch (type / 65536L)
 			{
 			case 61440L:
 			case 61441L:
@@ -321,7 +320,7 @@ namespace WindowsApplication1
 				return 0;
 			default:
 			{
-				long high = checked((long)global::System.Math.Round(unchecked((double)type / 65536.0)));
+				long high = type / 65536L;
 				if ((high & 61440L) == 61440L)
 				{
 					// Any other type with the top four bits set still has a 4-byte length field,
@@ -467,11 +466,15 @@ namespace WindowsApplication1
 						{
 							this.BiffDataStrECH.Append(body);
 						}
-						// Only continuations of 235 (EBh) are joined to the drawing buffer, so
-						// continuations of 236 (ECh) are left out of BiffDataStrECH.
+						// Continuations of 235 (EBh) and 236 (ECh) are joined to their drawing
+						// buffers.
 						if (recordType == 60 && lastType == 235)
 						{
 							this.BiffDataStrEBH.Append(body);
+						}
+						if (recordType == 60 && lastType == 236)
+						{
+							this.BiffDataStrECH.Append(body);
 						}
 						string typeText = Conversion.Hex(recordType) + "h)";
 						this.ShowData(Conversions.ToString(Operators.ConcatenateObject("(" + typeText + "", this.GetBiffName(recordType))), Conversions.ToString(recordLength), Conversions.ToString(this.DebugStr(body)), Conversions.ToString(this.DebugStrChr(body)));
@@ -515,8 +518,16 @@ namespace WindowsApplication1
 				CompoundFile compoundFile = new CompoundFile(fileName);
 				// Only the "Workbook" stream is read. Files whose main stream has a different name
 				// cause GetStream to fail.
-				CFStream stream = compoundFile.RootStorage.GetStream("Workbook");
-				byte[] data = stream.GetData();
+				byte[] data;
+				try
+				{
+					CFStream stream = compoundFile.RootStorage.GetStream("Workbook");
+					data = stream.GetData();
+				}
+				finally
+				{
+					compoundFile.Close();
+				}
 				// Encoding.Default maps each byte to one char so that Asc returns the byte value.
 				// This only holds for single-byte system code pages.
 				this.PrintBiff(Encoding.Default.GetString(data));
@@ -537,10 +548,9 @@ namespace WindowsApplication1
 				}
 				this.sbHtm.Append("</body>\r\n");
 				this.sbHtm.Append("</html>\r\n");
-				compoundFile.Close();
-				// The report always overwrites the same fixed path, and the write fails if that
-				// drive does not exist.
-				StreamWriter streamWriter = new StreamWriter("z:\\xx.htm", false, Encoding.Default);
+				// The report overwrites z:\xx.htm, or goes beside the workbook with its name when
+				// there is no z: drive.
+				StreamWriter streamWriter = new StreamWriter(Directory.Exists("z:") ? "z:\\xx.htm" : Path.ChangeExtension(fileName, ".htm"), false, Encoding.Default);
 				streamWriter.Write(this.sbHtm.ToString());
 				streamWriter.Flush();
 				streamWriter.Close();

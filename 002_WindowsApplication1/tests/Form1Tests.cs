@@ -1,6 +1,9 @@
+using System;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Text;
+using System.Windows.Forms;
 using OpenMcdf;
 using WindowsApplication1;
 using Xunit;
@@ -48,6 +51,8 @@ public class Form1Tests
 		file.Close();
 		Form1 form = new Form1();
 		Call(form, "PrintBiff", data);
+		// Each name found has closed biff.txt again.
+		File.Open(Path.Combine(Path.GetDirectoryName(typeof(Form1).Assembly.Location), "biff.txt"), FileMode.Open, FileAccess.Read, FileShare.None).Close();
 		Call(form, "PrintODBF", Field(form, "BiffDataStrEBH"));
 		string html = Field(form, "sbHtm");
 		Assert.Contains("<td>(809h)BOF</td><td>16</td>", html);
@@ -59,12 +64,62 @@ public class Form1Tests
 	}
 
 	[Fact]
-	public void PrintBiffJoinsOnlyDrawingGroupContinuesAndNamesUnknownTypesEmpty()
+	public void Button1WritesTheReportBesideTheWorkbookWhenThereIsNoDriveZ()
+	{
+		string folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
+		Directory.CreateDirectory(folder);
+		string path = Path.Combine(folder, "Book.xls");
+		using (RootStorage root = RootStorage.Create(path))
+		using (CfbStream stream = root.CreateStream("Workbook"))
+		{
+			byte[] bytes = Encoding.Default.GetBytes(Rec(0x809, new string('\0', 16)) + Rec(0xA, ""));
+			stream.Write(bytes, 0, bytes.Length);
+		}
+		Form1 form = new Form1();
+		// Mono's dialogs are forms: the open dialog is answered with the workbook, and the
+		// closing message is closed.
+		System.Windows.Forms.Timer timer = new System.Windows.Forms.Timer { Interval = 100 };
+		timer.Tick += (sender, e) =>
+		{
+			foreach (Form open in Application.OpenForms)
+			{
+				if (open == form)
+				{
+					continue;
+				}
+				ComboBox name = open.Controls.OfType<ComboBox>().FirstOrDefault(c => c.DropDownStyle != ComboBoxStyle.DropDownList);
+				if (name == null)
+				{
+					open.Close();
+					return;
+				}
+				name.Text = path;
+				open.Controls.OfType<Button>().First(b => b.Text == "Open").PerformClick();
+				return;
+			}
+		};
+		string current = Environment.CurrentDirectory;
+		Environment.CurrentDirectory = folder;
+		timer.Start();
+		try
+		{
+			Call(form, "Button1_Click", null, EventArgs.Empty);
+		}
+		finally
+		{
+			timer.Dispose();
+			Environment.CurrentDirectory = current;
+		}
+		Assert.Contains("<td>(809h)BOF</td><td>16</td>", File.ReadAllText(Path.Combine(folder, "Book.htm"), Encoding.Default));
+	}
+
+	[Fact]
+	public void PrintBiffJoinsDrawingContinuesAndNamesUnknownTypesEmpty()
 	{
 		Form1 form = new Form1();
 		Call(form, "PrintBiff", Rec(0xEB, "a") + Rec(0x3C, "b") + Rec(0xEC, "c") + Rec(0x3C, "d") + Rec(0x1234, "") + "xy");
 		Assert.Equal("ab", Field(form, "BiffDataStrEBH"));
-		Assert.Equal("c", Field(form, "BiffDataStrECH"));
+		Assert.Equal("cd", Field(form, "BiffDataStrECH"));
 		Assert.Contains("<td>(1234h)</td><td>0</td>", Field(form, "sbHtm"));
 		Assert.Equal(Rec(0xEB, "a") + Rec(0x3C, "b") + Rec(0xEC, "c") + Rec(0x3C, "d") + Rec(0x1234, ""), Call(form, "ListToStr"));
 	}
