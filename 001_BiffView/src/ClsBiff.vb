@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Reads and writes the BIFF8 records of a workbook's "Workbook" stream. Bytes are held as
-''' strings of one char a byte, turned from and into bytes through Encoding.Default, as Form1
-''' reads the pictures.
+''' strings of one char a byte, turned from and into bytes through ISO-8859-1, which keeps every
+''' byte on any system, as Form1 reads the pictures.
 ''' </summary>
 Public Class ClsBiff
     ''' <summary>
@@ -32,7 +32,7 @@ Public Class ClsBiff
     ''' Gives the lowest Bytes bytes of Value, little-endian, one char a byte.
     ''' </summary>
     Public Shared Function NumToStr(ByVal Value As Long, ByVal Bytes As Integer) As String
-        Return System.Text.Encoding.Default.GetString(BitConverter.GetBytes(Value), 0, Bytes)
+        Return System.Text.Encoding.GetEncoding("ISO-8859-1").GetString(BitConverter.GetBytes(Value), 0, Bytes)
     End Function
 
     ''' <summary>
@@ -40,7 +40,7 @@ Public Class ClsBiff
     ''' </summary>
     Public Shared Function StrToNum(ByVal Str As String, ByVal Pos As Integer, ByVal Bytes As Integer) As Long
         Dim b(7) As Byte
-        System.Text.Encoding.Default.GetBytes(Str, Pos, Bytes, b, 0)
+        System.Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(Str, Pos, Bytes, b, 0)
         Return BitConverter.ToInt64(b, 0)
     End Function
 
@@ -51,7 +51,7 @@ Public Class ClsBiff
                 st.CopyTo(ms)
             End Using
         End Using
-        Dim Data As String = System.Text.Encoding.Default.GetString(ms.ToArray)
+        Dim Data As String = System.Text.Encoding.GetEncoding("ISO-8859-1").GetString(ms.ToArray)
 
         BiffDataStrEBH.Length = 0
         BiffDataStrECH.Length = 0
@@ -75,7 +75,7 @@ Public Class ClsBiff
         For Each b As Biff In lBiff
             S.Append(NumToStr(b.RecType, 2) & NumToStr(b.RecLen, 2) & b.Data)
         Next
-        Dim Data() As Byte = System.Text.Encoding.Default.GetBytes(S.ToString)
+        Dim Data() As Byte = System.Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(S.ToString)
         Using root As OpenMcdf.RootStorage = OpenMcdf.RootStorage.Create(Path)
             Using st As OpenMcdf.CfbStream = root.CreateStream("Workbook")
                 st.Write(Data, 0, Data.Length)

@@ -109,7 +109,7 @@ Public Class ClsMsdg
     ''' </summary>
     Public Shared Function CF007(ByVal Img As String) As MSDG
         Dim md5 As System.Security.Cryptography.MD5 = System.Security.Cryptography.MD5.Create()
-        Dim Uid As String = System.Text.Encoding.Default.GetString(md5.ComputeHash(System.Text.Encoding.Default.GetBytes(Img)))
+        Dim Uid As String = System.Text.Encoding.GetEncoding("ISO-8859-1").GetString(md5.ComputeHash(System.Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(Img)))
         Dim Blip As String = ClsRecDef.W(&H46A0) & ClsRecDef.W(&HF01D) & ClsRecDef.DW(17 + Img.Length) & Uid & ClsBiff.NumToStr(&HFF, 1) & Img
         Return New MSDG(&H52, &HF007, ClsBiff.NumToStr(5, 1) & ClsBiff.NumToStr(5, 1) & Uid & ClsRecDef.W(&HFF) & ClsRecDef.DW(Blip.Length) & ClsRecDef.DW(1) & ClsRecDef.DW(0) & ClsRecDef.DW(0) & Blip)
     End Function
@@ -168,7 +168,7 @@ Public Class ClsMsdg
     ''' the property table in UTF-16 with a closing null.
     ''' </summary>
     Public Shared Function CF00B0023(ByVal Bse As Integer, ByVal Name As String) As MSDG
-        Dim Nm As String = System.Text.Encoding.Default.GetString(System.Text.Encoding.Unicode.GetBytes(Name & ChrW(0)))
+        Dim Nm As String = System.Text.Encoding.GetEncoding("ISO-8859-1").GetString(System.Text.Encoding.Unicode.GetBytes(Name & ChrW(0)))
         Return New MSDG(&H23, &HF00B, ClsRecDef.W(&H4104) & ClsRecDef.DW(Bse) & ClsRecDef.W(&HC105) & ClsRecDef.DW(Nm.Length) & Nm)
     End Function
 

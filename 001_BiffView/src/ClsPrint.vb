@@ -80,7 +80,7 @@ Public Class ClsPrint
     ' Each byte as two hex digits and a space, 16 bytes a line.
     Private Shared Function DebugStr(ByVal Str As String) As String
         Dim sb As New System.Text.StringBuilder
-        Dim b() As Byte = System.Text.Encoding.Default.GetBytes(Str)
+        Dim b() As Byte = System.Text.Encoding.GetEncoding("ISO-8859-1").GetBytes(Str)
         For I As Integer = 1 To b.Length
             sb.Append(Right("0" & Hex(b(I - 1)), 2) & " ")
             If I Mod 16 = 0 Then sb.Append("<br/>")

@@ -318,17 +318,17 @@ Public Class Form1
     ''' </summary>
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim s1 As String = My.Application.Info.DirectoryPath & "\XlsDocTest\"
-        Dim sr1 As StreamReader = New StreamReader(s1 & "~50x50p.jpg", System.Text.Encoding.Default)
+        Dim sr1 As StreamReader = New StreamReader(s1 & "~50x50p.jpg", System.Text.Encoding.GetEncoding("ISO-8859-1"))
         xImgP = sr1.ReadToEnd
         sr1.Close()
         sr1.Dispose()
 
-        Dim sr2 As StreamReader = New StreamReader(s1 & "~50x50c.jpg", System.Text.Encoding.Default)
+        Dim sr2 As StreamReader = New StreamReader(s1 & "~50x50c.jpg", System.Text.Encoding.GetEncoding("ISO-8859-1"))
         xImgC = sr2.ReadToEnd
         sr2.Close()
         sr2.Dispose()
 
-        Dim sr3 As StreamReader = New StreamReader(s1 & "~50x50l.jpg", System.Text.Encoding.Default)
+        Dim sr3 As StreamReader = New StreamReader(s1 & "~50x50l.jpg", System.Text.Encoding.GetEncoding("ISO-8859-1"))
         xImgL = sr3.ReadToEnd
         sr3.Close()
         sr3.Dispose()
@@ -341,8 +341,8 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Builds the checked sections into ClsPrint.sbHtm and saves it to FilePath with the system
-    ''' default encoding, replacing any existing file.
+    ''' Builds the checked sections into ClsPrint.sbHtm and saves it to FilePath in ISO-8859-1,
+    ''' replacing any existing file.
     ''' </summary>
     Private Sub PrintHTML(ByVal FilePath As String, ByVal Header As String, ByVal lBiff As List(Of ClsBiff.Biff), ByVal nEB As ClsMsdg.MSDG, ByVal nEC As ClsMsdg.MSDG)
         ClsPrint.PrintHead(Header)
@@ -351,7 +351,7 @@ Public Class Form1
         If CheckBox3.Checked Then ClsPrint.PrintTable(nEC, "Office 97-2007 Drawing DATA for (ECh)")
         ClsPrint.PrintFead()
 
-        Dim sw As StreamWriter = New StreamWriter(FilePath, False, System.Text.Encoding.Default)
+        Dim sw As StreamWriter = New StreamWriter(FilePath, False, System.Text.Encoding.GetEncoding("ISO-8859-1"))
         sw.Write(ClsPrint.sbHtm.ToString)
         sw.Flush()
         sw.Close()

@@ -1,7 +1,7 @@
 ' One class, so that the tests of the Shared buffers, sstList and sbHtm run one after another.
 Public Class BiffViewTests
-    ' Bytes that a single-byte code page keeps, 81h, 8Dh and 9Dh among them.
-    Private Shared ReadOnly Jpeg As String = Encoding.Default.GetString(New Byte() {&HFF, &HD8, &H81, &H8D, 0, &H9D, &HFF, &HD9})
+    ' Bytes over 7Fh, 81h, 8Dh and 9Dh among them, one char a byte.
+    Private Shared ReadOnly Jpeg As String = Encoding.GetEncoding("ISO-8859-1").GetString(New Byte() {&HFF, &HD8, &H81, &H8D, 0, &H9D, &HFF, &HD9})
 
     Private Shared Function Run(ByVal Form As Form1, ByVal Name As String, ByVal ParamArray Args() As Object) As Object
         Return GetType(Form1).GetMethod(Name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(Form, Args)
@@ -12,7 +12,7 @@ Public Class BiffViewTests
         If Untick <> "" Then CType(GetType(Form1).GetProperty(Untick, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(Form), System.Windows.Forms.CheckBox).Checked = False
         Dim Path As String = System.IO.Path.GetTempFileName
         Run(Form, "PrintHTML", Path, "Book.xls", lBiff, nEB, nEC)
-        Return File.ReadAllText(Path, Encoding.Default)
+        Return File.ReadAllText(Path, Encoding.GetEncoding("ISO-8859-1"))
     End Function
 
     ' A workbook as Test1 XLS and Test2 XLS make it, shortened; with Pictures, through the SST.
@@ -123,6 +123,11 @@ Public Class BiffViewTests
         Assert.Equal(2, Split(ClsBiff.BiffDataStrEBH.ToString, Jpeg).Length - 1)
         Assert.Contains("<td>+(F001002Fh)</td>", Made)
         Assert.Contains("<td>+++(F0110000h)</td><td>0</td>", Made)
+
+        ' Form1_Load keeps each byte of the pictures, whatever the system's code page.
+        Dim Form As New Form1
+        Run(Form, "Form1_Load", Nothing, EventArgs.Empty)
+        Assert.Equal(File.ReadAllBytes(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(GetType(Form1).Assembly.Location), "XlsDocTest", "~50x50p.jpg")), Encoding.GetEncoding("ISO-8859-1").GetBytes(Form.xImgP))
     End Sub
 
     <Fact>
