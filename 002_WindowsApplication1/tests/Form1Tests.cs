@@ -25,6 +25,17 @@ public class Form1Tests
 		return "" + (char)(value & 255) + (char)((value >> 8) & 255) + (char)((value >> 16) & 255) + (char)(value >> 24);
 	}
 
+	// Writes a compound file whose "Workbook" stream holds the records, one byte a char.
+	private static void Workbook(string path, string records)
+	{
+		using (RootStorage root = RootStorage.Create(path))
+		using (CfbStream stream = root.CreateStream("Workbook"))
+		{
+			byte[] bytes = Encoding.Default.GetBytes(records);
+			stream.Write(bytes, 0, bytes.Length);
+		}
+	}
+
 	private static object Call(Form1 form, string name, params object[] args)
 	{
 		return typeof(Form1).GetMethod(name, BindingFlags.Instance | BindingFlags.Public | BindingFlags.NonPublic).Invoke(form, args);
@@ -40,12 +51,7 @@ public class Form1Tests
 	{
 		string group = Od(0xF000000F, Od(0xF0060000, "12345678"));
 		string path = Path.GetTempFileName();
-		using (RootStorage root = RootStorage.Create(path))
-		using (CfbStream stream = root.CreateStream("Workbook"))
-		{
-			byte[] bytes = Encoding.Default.GetBytes(Rec(0x809, new string('\0', 16)) + Rec(0xEB, group.Substring(0, 10)) + Rec(0x3C, group.Substring(10)) + Rec(0xA, ""));
-			stream.Write(bytes, 0, bytes.Length);
-		}
+		Workbook(path, Rec(0x809, new string('\0', 16)) + Rec(0xEB, group.Substring(0, 10)) + Rec(0x3C, group.Substring(10)) + Rec(0xA, ""));
 		CompoundFile file = new CompoundFile(path);
 		string data = Encoding.Default.GetString(file.RootStorage.GetStream("Workbook").GetData());
 		file.Close();
@@ -69,12 +75,7 @@ public class Form1Tests
 		string folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
 		Directory.CreateDirectory(folder);
 		string path = Path.Combine(folder, "Book.xls");
-		using (RootStorage root = RootStorage.Create(path))
-		using (CfbStream stream = root.CreateStream("Workbook"))
-		{
-			byte[] bytes = Encoding.Default.GetBytes(Rec(0x809, new string('\0', 16)) + Rec(0xA, ""));
-			stream.Write(bytes, 0, bytes.Length);
-		}
+		Workbook(path, Rec(0x809, new string('\0', 16)) + Rec(0xA, ""));
 		Form1 form = new Form1();
 		// Mono's dialogs are forms: the open dialog is answered with the workbook, and the
 		// closing message is closed.
