@@ -117,7 +117,6 @@ Public Class Form1
             lBiff.Add(ClsRecDef.CNumber(0, 2, 15, 47.33))
 
 
-            Dim iWindow2 As Integer = lBiff.Count
             lBiff.Add(ClsRecDef.CWindow2)
             lBiff.Add(ClsRecDef.CEof)
 
@@ -125,11 +124,11 @@ Public Class Form1
             ' the addresses.
             ClsBiff.UpdateAdr(lBiff)
 
-            Dim iIndex As Integer = ClsBiff.GetIndex(lBiff, &H809, 1)
+            Dim iIndex As Integer = ClsBiff.GetIndex(lBiff, ClsRecTypes.RECTYPE_BOF, 1)
             ' The BSHEET placeholder was written with offset 0 because the worksheet position is
-            ' only known after UpdateAdr. It is rebuilt here with the xAdr of the &H809 record
-            ' that GetIndex finds. The name stays "sheet" so the record keeps its size and the
-            ' addresses just computed stay valid.
+            ' only known after UpdateAdr. It is rebuilt here with the xAdr of the worksheet's BOF
+            ' record that GetIndex finds. The name stays "sheet" so the record keeps its size and
+            ' the addresses just computed stay valid.
             lBiff(iBsheet) = ClsRecDef.CBSheet(lBiff(iIndex).xAdr, "sheet")
 
             Dim fi As New FileInfo(saveFileDialog1.FileName)
@@ -296,7 +295,7 @@ Public Class Form1
             ' this line leaves the BSHEET offset and the xAdr values stale.
             ClsBiff.UpdateAdr(lBiff)
 
-            Dim iIndex As Integer = ClsBiff.GetIndex(lBiff, &H809, 1)
+            Dim iIndex As Integer = ClsBiff.GetIndex(lBiff, ClsRecTypes.RECTYPE_BOF, 1)
             ' This is the same rewrite as in Test1. It must follow the final UpdateAdr, because
             ' the drawing, SST and EXTSST inserts move the worksheet records.
             lBiff(iBsheet) = ClsRecDef.CBSheet(lBiff(iIndex).xAdr, "sheet")

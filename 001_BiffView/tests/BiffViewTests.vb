@@ -71,7 +71,7 @@ Public Class BiffViewTests
             ClsBiff.AddEXTSSTFF(lBiff)
         End If
         ClsBiff.UpdateAdr(lBiff)
-        lBiff(1) = ClsRecDef.CBSheet(lBiff(ClsBiff.GetIndex(lBiff, &H809, 1)).xAdr, "sheet")
+        lBiff(1) = ClsRecDef.CBSheet(lBiff(ClsBiff.GetIndex(lBiff, ClsRecTypes.RECTYPE_BOF, 1)).xAdr, "sheet")
         Return lBiff
     End Function
 
@@ -170,8 +170,8 @@ Public Class BiffViewTests
         ClsBiff.UpdateAdr(lBiff)
         Assert.Equal(0, lBiff(0).xAdr)
         Assert.Equal(24, lBiff(2).xAdr)
-        Assert.Equal(2, ClsBiff.GetIndex(lBiff, &H809, 1))
-        Assert.Equal(-1, ClsBiff.GetIndex(lBiff, &H809, 2))
+        Assert.Equal(2, ClsBiff.GetIndex(lBiff, ClsRecTypes.RECTYPE_BOF, 1))
+        Assert.Equal(-1, ClsBiff.GetIndex(lBiff, ClsRecTypes.RECTYPE_BOF, 2))
     End Sub
 
     <Fact>
