@@ -29,7 +29,7 @@ namespace WindowsApplication1
 		[global::System.Runtime.CompilerServices.AccessedThroughProperty("CheckBox2")]
 		private CheckBox _CheckBox2;
 
-		private global::System.Collections.Generic.List<string> l;
+		private global::System.Collections.Generic.List<string> lBiff;
 
 		private int OdTab;
 		private global::System.Text.StringBuilder sbHtm;
@@ -40,7 +40,7 @@ namespace WindowsApplication1
 		{
 			this.Load += new global::System.EventHandler(this.Form1_Load);
 			global::WindowsApplication1.Form1.__ENCAddToList(this);
-			this.l = new global::System.Collections.Generic.List<string>();
+			this.lBiff = new global::System.Collections.Generic.List<string>();
 			this.OdTab = 0;
 			this.sbHtm = new global::System.Text.StringBuilder();
 			this.BiffDataStrEBH = new global::System.Text.StringBuilder();
@@ -295,9 +295,9 @@ namespace WindowsApplication1
 			string result = "";
 			checked
 			{
-				while (i < this.l.Count)
+				while (i < this.lBiff.Count)
 				{
-					result += this.l[i];
+					result += this.lBiff[i];
 					i++;
 				}
 				return result;
@@ -433,7 +433,7 @@ namespace WindowsApplication1
 			checked
 			{
 				int i = 0;
-				this.l.Clear();
+				this.lBiff.Clear();
 				while (i < BiffStr.Length)
 				{
 					// Fewer than 4 bytes left cannot hold a header, so those bytes are stepped
@@ -457,7 +457,7 @@ namespace WindowsApplication1
 						{
 							lastType = recordType;
 						}
-						this.l.Add(header + lengthBytes + body);
+						this.lBiff.Add(header + lengthBytes + body);
 						if (recordType == 235)
 						{
 							this.BiffDataStrEBH.Append(body);
