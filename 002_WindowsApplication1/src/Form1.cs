@@ -81,7 +81,7 @@ namespace WindowsApplication1
 					global::WindowsApplication1.Form1.__ENCList.Capacity = global::WindowsApplication1.Form1.__ENCList.Count;
 				}
 				// Entries are held as weak references so the list does not keep forms alive.
-				global::WindowsApplication1.Form1.__ENCList.Add(new global::System.WeakReference(global::System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(value)));
+				global::WindowsApplication1.Form1.__ENCList.Add(new global::System.WeakReference(value));
 			}
 			finally
 			{
@@ -263,7 +263,6 @@ namespace WindowsApplication1
 			}
 		}
 
-		[global::System.Runtime.CompilerServices.MethodImpl(global::System.Runtime.CompilerServices.MethodImplOptions.NoInlining | global::System.Runtime.CompilerServices.MethodImplOptions.NoOptimization)]
 		private object GetBiffName(int Type)
 		{
 			// Reopens biff.txt for every record. Each line must be "hexType,name", and a line
@@ -277,7 +276,7 @@ namespace WindowsApplication1
 					string[] parts = Strings.Split(line, ",", -1, CompareMethod.Binary);
 					// The "&h" prefix makes the VB conversion parse the first field as hex, so
 					// "3C" matches type 60.
-					if (Conversions.ToDouble("&h" + parts[0].Trim()) == (double)Type)
+					if (Conversions.ToDouble("&h" + parts[0].Trim()) == Type)
 					{
 						streamReader.Close();
 						return parts[1].Trim();
@@ -337,18 +336,7 @@ namespace WindowsApplication1
 		public void ShowData(string data1, string data2, string data3, string data4)
 		{
 			this.sbHtm.Append("<tr>\r\n");
-			this.sbHtm.Append(string.Concat(new string[]
-			{
-				"<td>",
-				data1,
-				"</td><td>",
-				data2,
-				"</td><td>",
-				data3,
-				"</td><td>",
-				data4,
-				"</td>\r\n"
-			}));
+			this.sbHtm.Append("<td>" + data1 + "</td><td>" + data2 + "</td><td>" + data3 + "</td><td>" + data4 + "</td>\r\n");
 			this.sbHtm.Append("</tr>\r\n");
 		}
 
@@ -374,22 +362,21 @@ namespace WindowsApplication1
 						// Assembles the 32-bit header little-endian from four chars, so the bytes
 						// 0F 00 04 F0 give 0xF004000F. The low 16 bits are then ignored by
 						// ChkType, which only looks at the top half.
-						recordType = Strings.Asc(Strings.Mid(header, 1, 1)) + (long)Strings.Asc(Strings.Mid(header, 2, 1)) * 256L + ((long)Strings.Asc(Strings.Mid(header, 3, 1)) * 65536L + (long)Strings.Asc(Strings.Mid(header, 4, 1)) * 16777216L);
+						recordType = Strings.Asc(Strings.Mid(header, 1, 1)) + Strings.Asc(Strings.Mid(header, 2, 1)) * 256L + Strings.Asc(Strings.Mid(header, 3, 1)) * 65536L + Strings.Asc(Strings.Mid(header, 4, 1)) * 16777216L;
 						i += 4;
-						lengthBytes = Conversions.ToString(0);
 						int kind = this.ChkType(recordType);
 						switch (kind)
 						{
 						case 0:
 						case 1:
 							lengthBytes = Strings.Mid(OdStr, i + 1, 4);
-							recordLength = Strings.Asc(Strings.Mid(lengthBytes, 1, 1)) + (long)Strings.Asc(Strings.Mid(lengthBytes, 2, 1)) * 256L + ((long)Strings.Asc(Strings.Mid(lengthBytes, 3, 1)) * 65536L + (long)Strings.Asc(Strings.Mid(lengthBytes, 4, 1)) * 16777216L);
+							recordLength = Strings.Asc(Strings.Mid(lengthBytes, 1, 1)) + Strings.Asc(Strings.Mid(lengthBytes, 2, 1)) * 256L + Strings.Asc(Strings.Mid(lengthBytes, 3, 1)) * 65536L + Strings.Asc(Strings.Mid(lengthBytes, 4, 1)) * 16777216L;
 							i += 4;
 							break;
 						case 2:
 							// With no length field the record swallows everything left, so parsing
 							// of this level ends after it.
-							recordLength = (long)OdStr.Length - (long)i;
+							recordLength = OdStr.Length - i;
 							Trace.WriteLine("xx" + Conversions.ToString(recordLength));
 							break;
 						}
@@ -397,7 +384,7 @@ namespace WindowsApplication1
 						// returns only what is left, but i still advances by the full length,
 						// which ends the loop.
 						body = Strings.Mid(OdStr, i + 1, (int)recordLength);
-						i = (int)((long)i + recordLength);
+						i = (int)(i + recordLength);
 						string indent = Strings.StrDup(this.OdTab, "+");
 						if (kind == 0)
 						{
@@ -476,8 +463,7 @@ namespace WindowsApplication1
 						{
 							this.BiffDataStrECH.Append(body);
 						}
-						string typeText = Conversion.Hex(recordType) + "h)";
-						this.ShowData(Conversions.ToString(Operators.ConcatenateObject("(" + typeText + "", this.GetBiffName(recordType))), Conversions.ToString(recordLength), Conversions.ToString(this.DebugStr(body)), Conversions.ToString(this.DebugStrChr(body)));
+						this.ShowData(Conversions.ToString(Operators.ConcatenateObject("(" + Conversion.Hex(recordType) + "h)", this.GetBiffName(recordType))), Conversions.ToString(recordLength), Conversions.ToString(this.DebugStr(body)), Conversions.ToString(this.DebugStrChr(body)));
 					}
 					else
 					{
@@ -490,7 +476,7 @@ namespace WindowsApplication1
 
 		private void Button1_Click(object sender, global::System.EventArgs e)
 		{
-			long tickCount = checked((long)My.MyProject.Computer.Clock.TickCount);
+			long tickCount = My.MyProject.Computer.Clock.TickCount;
 			OpenFileDialog openFileDialog = new OpenFileDialog();
 			string fileName = "";
 			if (openFileDialog.ShowDialog() == DialogResult.OK)

@@ -9,7 +9,6 @@ using System.Configuration;
 using System.Diagnostics;
 using System.Globalization;
 using System.Resources;
-using System.Runtime.CompilerServices;
 
 namespace WindowsApplication1.My.Resources
 {
@@ -55,7 +54,7 @@ namespace WindowsApplication1.My
 	{
 		private static bool addedHandler;
 
-		private static object addedHandlerLockObject = RuntimeHelpers.GetObjectValue(new object());
+		private static object addedHandlerLockObject = new object();
 
 		private static MySettings defaultInstance = (MySettings)SettingsBase.Synchronized(new MySettings());
 
